@@ -187,11 +187,11 @@ Namespace Telerik.Web.UI
             response.AddHeader("Content-Disposition", "attachment; filename=" & ExportSettings.FileName & ".xls")
             Using xml = XmlWriter.Create(response.Output, New XmlWriterSettings With {.Indent = True})
                 xml.WriteProcessingInstruction("mso-application", "progid=""Excel.Sheet""")
-                xml.WriteStartElement("Workbook", Spreadsheet)
+                xml.WriteStartElement("", "Workbook", Spreadsheet)
                 xml.WriteAttributeString("xmlns", "ss", Nothing, Spreadsheet)
-                xml.WriteStartElement("Worksheet", Spreadsheet)
-                xml.WriteAttributeString("Name", Spreadsheet, ExportSettings.FileName)
-                xml.WriteStartElement("Table", Spreadsheet)
+                xml.WriteStartElement("", "Worksheet", Spreadsheet)
+                xml.WriteAttributeString("ss", "Name", Spreadsheet, ExportSettings.FileName)
+                xml.WriteStartElement("", "Table", Spreadsheet)
                 WriteRow(xml, VisibleColumns.Select(Function(column) column.HeaderText))
                 For Each item As Control In Controls
                     WriteRow(xml, item.Controls.Cast(Of Control).Select(AddressOf CellText))
@@ -202,11 +202,11 @@ Namespace Telerik.Web.UI
         End Sub
 
         Private Shared Sub WriteRow(xml As XmlWriter, texts As IEnumerable(Of String))
-            xml.WriteStartElement("Row", Spreadsheet)
+            xml.WriteStartElement("", "Row", Spreadsheet)
             For Each value In texts
-                xml.WriteStartElement("Cell", Spreadsheet)
-                xml.WriteStartElement("Data", Spreadsheet)
-                xml.WriteAttributeString("Type", Spreadsheet, "String")
+                xml.WriteStartElement("", "Cell", Spreadsheet)
+                xml.WriteStartElement("", "Data", Spreadsheet)
+                xml.WriteAttributeString("ss", "Type", Spreadsheet, "String")
                 xml.WriteString(value)
                 xml.WriteEndElement()
                 xml.WriteEndElement()
