@@ -153,7 +153,7 @@ Namespace Telerik.Web.UI
             Dim filters = From column In Columns Where FilterText(column) <> ""
                           Select "CONVERT([" & column.DataField & "], 'System.String') LIKE '%" &
                               Regex.Replace(FilterText(column), "[\[\]*%]", "[$0]").Replace("'", "''") & "%'"
-            Dim sort As String = If(GetState("SortExpression", ""), "")
+            Dim sort As String = GetState("SortExpression", "")
             Dim view As New DataView(table, String.Join(" AND ", filters),
                                      If(sort = "", "", "[" & sort & "] " & GetState("SortOrder", "ASC")), DataViewRowState.CurrentRows)
             _rowCount = view.Count
