@@ -47,8 +47,7 @@ Partial Class passwords_discovery_viewhistory
         ' SelectedIndexChanged.
         GridActionsComboBox.SelectedValue = "Grid Layout Actions..."
 
-        Dim sb As String = "displayPopupMessage('Grid Settings Successfully Saved.');"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", sb.ToString(), True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", "displayPopupMessage('Grid Settings Successfully Saved.');", True)
     End Sub
 
     Protected Sub RadGrid1_NeedDataSource(ByVal source As Object, ByVal e As Telerik.Web.UI.GridNeedDataSourceEventArgs) Handles RadGrid1.NeedDataSource
